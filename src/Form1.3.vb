@@ -8,11 +8,6 @@ Partial Public Class Form1
 
     '//////////////////////////////////////////////////////////////////////////////////////////////////////////////
 
-    ''' <summary>
-    ''' Sleep blocks the calling thread. Every serial exchange here runs on the UI thread, so the
-    ''' form freezes during each pause.
-    ''' </summary>
-    Public Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Long)
 
 
     Private Function Ins_dot(ByVal value As String, ByVal accuracy As Integer) As String

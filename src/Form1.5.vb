@@ -388,7 +388,7 @@ Partial Public Class Form1
                 End If
             End If
             If ((e.RowIndex >= 0 And e.RowIndex <= num_regs) And e.ColumnIndex = 6) Then
-                send_new_value = RegView("Monitor", e.RowIndex).Value
+                send_new_value = RegView("monitor", e.RowIndex).Value
                 len_value = Val(send_new_value)
                 ' Only a monitor value of 1 enables monitoring. Anything else turns it off.
                 If (len_value = 1) Then

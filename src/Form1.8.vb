@@ -4,8 +4,6 @@ Imports System.Math
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
-
     Public Structure REG_DETAILS
         Dim RegName As String
         Dim RegStatus As Boolean

@@ -947,11 +947,11 @@ Partial Class Form1
         'RegView
         '
         Me.RegView.AllowUserToOrderColumns = True
-        Me.RegView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.RegView.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.AllCells
         Me.RegView.BackgroundColor = System.Drawing.SystemColors.ControlLight
         Me.RegView.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.RegView.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Slno, Me.addr, Me.regs, Me.attrb, Me.length, Me.value, Me.monitor})
+        Me.RegView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.RegView.Location = New System.Drawing.Point(18, 210)
         Me.RegView.Name = "RegView"
         Me.RegView.RowHeadersWidth = 15
@@ -2616,7 +2616,6 @@ Partial Class Form1
         'SerialPort1
         '
         Me.SerialPort1.ReadTimeout = 5000
-        Me.SerialPort1.ReceivedBytesThreshold = 10
         Me.SerialPort1.WriteTimeout = 1000
         '
         'UpdateTimer
