@@ -244,11 +244,11 @@ Partial Public Class Form1
             SendBuffer(0) = "X"
             SendToEnergyMeter(1)
             Sleep(20)
-            SerialPort1.ReadExisting()
+            SerialPort1.DiscardInBuffer()
             Comm_err = False
         End If
         ' Drops stale bytes so the next reply belongs to the next command.
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("PHA_V_RMS")
             Vr.Text = (Ins_dot(HexToBCD(GetData().Trim), 1))

@@ -68,7 +68,7 @@ Partial Public Class Form1
             SendBuffer(0) = "X"
             SendToEnergyMeter(1)
             Sleep(20)
-            SerialPort1.ReadExisting()
+            SerialPort1.DiscardInBuffer()
             Comm_err = False
         End If
 
@@ -80,7 +80,7 @@ Partial Public Class Form1
         All_Regs()
         RefreshInstantaniousDataMethod()
 
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
         UpdateTimer.Enabled = PREV_UPDATE_TIMER_STATE
         Reg_update.Enabled = False
         Reg_update.Value = 0
@@ -129,7 +129,7 @@ Partial Public Class Form1
         SendBuffer(6) = "X"
         ' Stale bytes are discarded before the request, so GetData reads only this command's
         ' reply.
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
         SendToEnergyMeter(7)
 
 
@@ -165,7 +165,7 @@ Partial Public Class Form1
 
         SendBuffer(ind + 4) = "X"
 
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
         SendToEnergyMeter(ind + 5)
         ' The reply is read so it does not sit in the input buffer, then it is discarded.
         reg_temp = (GetData()).Trim
@@ -328,7 +328,7 @@ Partial Public Class Form1
                 UpdateTimer.Enabled = False
                 Sleep(10)
 
-                SerialPort1.ReadExisting()
+                SerialPort1.DiscardInBuffer()
 
                 Cal_prog.Visible = True
                 Cal_prog.Value = 0
@@ -499,7 +499,7 @@ Partial Public Class Form1
                 Sleep(10)
                 read_port()
                 read_port()
-                SerialPort1.ReadExisting()
+                SerialPort1.DiscardInBuffer()
 
 
                 Sleep(20)
@@ -508,7 +508,7 @@ Partial Public Class Form1
                 Sleep(10)
                 read_port()
 
-                SerialPort1.ReadExisting()
+                SerialPort1.DiscardInBuffer()
 
                 Sleep(3)
 

@@ -128,7 +128,7 @@ Partial Public Class Form1
         SendBuffer(0) = "X"c
         SendToEnergyMeter(1)
         Sleep(100)
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
 
         Cal_prog.Visible = True : Cal_prog.Enabled = True : Cal_prog.Value = 0 : Cal_prog.Minimum = 0 : Cal_prog.Maximum = 100
 
@@ -334,7 +334,7 @@ Partial Public Class Form1
         SendBuffer(0) = "X"c
         SendToEnergyMeter(1)
         Sleep(100)
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
 
         Cal_prog.Value = 100
         Cal_prog.Visible = False

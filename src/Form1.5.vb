@@ -21,7 +21,7 @@ Partial Public Class Form1
             SendToEnergyMeter(2)
             temp(1) = Chr(read_port())
             temp(2) = Chr(read_port())
-            SerialPort1.ReadExisting()
+            SerialPort1.DiscardInBuffer()
         Else
             MsgBox("COM Port is not Initialized")
         End If
@@ -176,7 +176,7 @@ Partial Public Class Form1
         SendBuffer(0) = "X"
         SendToEnergyMeter(1)
         Sleep(100)
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
         Cal_prog.Value = Cal_prog.Value + 10
 
         ' LINE_CYCLE is log2 of the chosen line cycle count, set in Freq_sel_SelectedIndexChanged.
@@ -323,7 +323,7 @@ Partial Public Class Form1
         SendToEnergyMeter(1)
         read_port()
         Sleep(10)
-        SerialPort1.ReadExisting()
+        SerialPort1.DiscardInBuffer()
         Cal_prog.Value = Cal_prog.Value + 10
         Do
             Read_cmd_Send("CAL_CONTROL")
@@ -429,12 +429,12 @@ Partial Public Class Form1
         ' "QX" within 200 ms, and anything else, extra bytes included, counts as disconnected. The
         ' Sleep runs on the UI thread on every tick.
         If SerialPort1.IsOpen = True Then
-            SerialPort1.ReadExisting()
+            SerialPort1.DiscardInBuffer()
             SendBuffer(0) = ("E")
             SendBuffer(1) = ("X")
             SendToEnergyMeter(2)
             Sleep(200)
-            readstuff = SerialPort1.ReadExisting()
+            If SerialPort1.BytesToRead > 0 Then readstuff = SerialPort1.ReadExisting()
             If readstuff = "QX" Then
                 Meter_Present.Text = "Meter Detected"
                 Meter_Present.BackColor = Color.Green
@@ -471,7 +471,7 @@ Partial Public Class Form1
                 SendBuffer(0) = ("X")
                 SendToEnergyMeter(1)
                 Sleep(2)
-                SerialPort1.ReadExisting()
+                SerialPort1.DiscardInBuffer()
             End If
         End If
 

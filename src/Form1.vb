@@ -103,10 +103,12 @@ Partial Public Class Form1
     Dim STD_VAR As Double
 
     ''' <summary>
-    ''' Declare statements are implicitly Shared, so Sleep needs no form instance. It blocks the
+    ''' Sleep is Shared, so it needs no form instance. It blocks the
     ''' calling thread for the whole interval. On the UI thread, the form stops repainting and its
     ''' Windows Forms timers cannot tick until it returns.
     ''' </summary>
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Shared Sub Sleep(ByVal dwMilliseconds As Long)
+        System.Threading.Thread.Sleep(CInt(dwMilliseconds))
+    End Sub
 
 End Class

@@ -31,6 +31,14 @@ Public Class FormDriver
         Next
     End Sub
 
+    ''' <summary>Refresh List, choose the meter's port, and wait until the meter is detected.</summary>
+    Public Sub Connect(meter As MeterLine)
+        Form.RefreshList.PerformClick()
+        Form.SelectCom1.DroppedDown = False
+        Form.SelectCom1.SelectedItem = meter.Port
+        Assert.True(PumpUntil(Function() Form.Meter_Present.Text = "Meter Detected"), "meter not detected")
+    End Sub
+
     ''' <summary>Processes the form's messages for the given time.</summary>
     Public Sub Pump(milliseconds As Integer)
         Dim until = Date.Now.AddMilliseconds(milliseconds)
@@ -57,5 +65,61 @@ Public Class FormDriver
         If Form.SerialPort1.IsOpen Then Form.SerialPort1.Close()
         Form.Close()
         Form.Dispose()
+    End Sub
+End Class
+
+''' <summary>
+''' The meter stand-in (stubs/Meter) on its own pseudo-terminal, /dev/ttyUSB9n, with its own line
+''' and EEPROM files, so that tests do not share meter state.
+''' </summary>
+Public Class MeterLine
+    Implements IDisposable
+
+    Private Shared count As Integer = 0
+    Public ReadOnly Port As String
+    Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "meter" & Guid.NewGuid().ToString("N"))
+    Private socat As Process
+
+    Public Sub New(Optional volts As Double = 240, Optional amperes As Double = 10, Optional pf As Double = 1, Optional hertz As Double = 50)
+        count += 1
+        Port = "/dev/ttyUSB9" & count
+        IO.Directory.CreateDirectory(Folder)
+        SetLine(volts, amperes, pf, hertz)
+        Start()
+    End Sub
+
+    Public Sub Start()
+        Dim here = AppDomain.CurrentDomain.BaseDirectory
+        Dim meter = String.Join(" ", {"mono", IO.Path.Combine(here, "Meter.exe"), IO.Path.Combine(here, "Registers.txt"),
+                                      IO.Path.Combine(Folder, "line.txt"), IO.Path.Combine(Folder, "eeprom.txt")})
+        socat = Process.Start(New ProcessStartInfo("socat", $"pty,link={Port},raw,echo=0 ""EXEC:{meter}""") With {.UseShellExecute = False})
+        Dim until = Date.Now.AddSeconds(10)
+        Do Until IO.File.Exists(Port) OrElse Date.Now > until
+            Threading.Thread.Sleep(50)
+        Loop
+        Threading.Thread.Sleep(500)
+    End Sub
+
+    ''' <summary>Sets the line the meter measures, as a person edits its line file.</summary>
+    Public Sub SetLine(volts As Double, amperes As Double, pf As Double, hertz As Double)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "line.txt"),
+                             FormattableString.Invariant($"V={volts}{vbLf}I={amperes}{vbLf}PF={pf}{vbLf}Hz={hertz}{vbLf}"))
+    End Sub
+
+    ''' <summary>Pauses (False) or resumes (True) the stand-in: a meter that stops answering, port still there.</summary>
+    Public Sub Answering(yes As Boolean)
+        Process.Start("pkill", $"-{If(yes, "CONT", "STOP")} -P {socat.Id}").WaitForExit()
+    End Sub
+
+    ''' <summary>Ends the stand-in; the program must have closed the port first.</summary>
+    Public Sub [Stop]()
+        Answering(True)
+        socat.Kill()
+        socat.WaitForExit()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        [Stop]()
+        IO.Directory.Delete(Folder, True)
     End Sub
 End Class
