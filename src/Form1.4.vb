@@ -535,5 +535,76 @@ Partial Public Class Form1
             End If
         End If
     End Sub
+    Private Sub C1_Current_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1_Current.TextChanged
+        If IsNumeric(C1_Current.Text) = False And C1_Current.Text <> "" Then
+            C1_Current.Text = "10.00"
+            MsgBox("Enter Valid parameter value")
+        ElseIf Val(C1_Current.Text) > Val(Max_Current.Text) Then
+            MsgBox("Calibration current is more than Maximum permissible current")
+            C1_Current.Text = Max_Current.Text
+        End If
+    End Sub
+    Private Sub C2_Current_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C2_Current.TextChanged
+        ' Stage 2 measures at the stage 1 current.
+        If IsNumeric(C2_Current.Text) = False And C2_Current.Text <> "" Then
+            C2_Current.Text = C1_Current.Text
+            MsgBox("Enter Valid parameter value")
+        ElseIf Val(C2_Current.Text) <> Val(C1_Current.Text) Then
+            C2_Current.Text = C1_Current.Text
+            MsgBox("Phase 2 Calibration Current should be same as that of Phase 1 Calibration")
+        End If
+    End Sub
+    Private Sub C3_Current_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C3_Current.TextChanged
+        ' Stage 3 measures below the stage 1 current; the reset value C1/100 passes when the handler
+        ' runs again.
+        If IsNumeric(C3_Current.Text) = False And C3_Current.Text <> "" Then
+            C3_Current.Text = Val(C1_Current.Text) / 100
+            MsgBox("Enter Valid parameter value")
+        ElseIf Val(C3_Current.Text) >= Val(C1_Current.Text) Then
+            C3_Current.Text = Val(C1_Current.Text) / 100
+            MsgBox("Phase 3 Calibration current has to be lesser than that of Phase 1")
+        End If
+    End Sub
+    Private Sub C4_Current_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C4_Current.TextChanged
+        ' Stage 4 divides by (C1/C4)^2 - 1, so C4 must stay below C1; the reset value is C1/10.
+        If IsNumeric(C4_Current.Text) = False And C4_Current.Text <> "" Then
+            C4_Current.Text = Val(C1_Current.Text) / 10
+            MsgBox("Enter Valid parameter value")
+        ElseIf Val(C4_Current.Text) >= Val(C1_Current.Text) Then
+            C4_Current.Text = Val(C1_Current.Text) / 10
+            MsgBox("Phase 4 Calibration current has to be lesser than that of Phase 1")
+        End If
+    End Sub
+    Private Sub C1_PF_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1_PF.TextChanged
+        Keep_PF(C1_PF, "1.0", "Phase 1")
+    End Sub
+    Private Sub C2_PF_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C2_PF.TextChanged
+        Keep_PF(C2_PF, "0.5", "Phase 2")
+    End Sub
+    Private Sub C3_PF_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C3_PF.TextChanged
+        Keep_PF(C3_PF, "1.0", "Phase 3")
+    End Sub
+    Private Sub C4_PF_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C4_PF.TextChanged
+        Keep_PF(C4_PF, "1.0", "Phase 4")
+    End Sub
+    ''' <summary>
+    ''' Each stage's formulas hold for its own power factor, so its box keeps that value.
+    ''' </summary>
+    Private Sub Keep_PF(ByVal box As TextBox, ByVal pf As String, ByVal phase As String)
+        If IsNumeric(box.Text) = False Then
+            box.Text = pf
+            MsgBox("Enter Valid parameter value")
+        ElseIf Val(box.Text) <> Val(pf) Then
+            box.Text = pf
+            MsgBox(phase & " Calibration Power Factor should be " & pf)
+        End If
+    End Sub
+    Private Sub Line_Freq_Enter_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Line_Freq_Enter.TextChanged
+        ' The Save handlers write Hex of this box, so it stays numeric.
+        If IsNumeric(Line_Freq_Enter.Text) = False Then
+            Line_Freq_Enter.Text = "50"
+            MsgBox("Enter Valid parameter value")
+        End If
+    End Sub
 
 End Class

@@ -147,6 +147,83 @@ Partial Public Class Form1
             Write_cmd_Send("PHA_I_RMS_GLSB", Hex(I_RMS_GLSB))
         End If
     End Sub
+
+    ''' <summary>
+    ''' PROCEED runs the present stage, then offers the next one. Once the multi point active stages
+    ''' are done, Calibration_Stage_R is 1 and the reactive stages run through Cal_YES_R_Click.
+    ''' </summary>
+    Private Sub Initiate_YES_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Initiate_YES.Click
+        Dim reactive As Boolean = Calibration_Stage_R <> 0
+        If reactive Then
+            Cal_YES_R_Click(sender, e)
+        ElseIf Not mul_cal_point Then
+            If Calibration_Stage = 1 Then Calibration_Stage_1_Single() Else Calibration_Stage_2_Single()
+        ElseIf Calibration_Stage = 1 Then
+            Calibration_Stage_1()
+        ElseIf Calibration_Stage = 2 Then
+            Calibration_Stage_2()
+        ElseIf Calibration_Stage = 3 Then
+            Calibration_Stage_3()
+        Else
+            Calibration_Stage_4()
+        End If
+        ' An abort during the stage (Abort_Cal) has already ended the calibration.
+        If cal_in_prog Then Next_Cal_Stage(reactive)
+    End Sub
+
+    ''' <summary>
+    ''' SKIP offers the next stage without measuring.
+    ''' </summary>
+    Private Sub Initiate_NO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Initiate_NO.Click
+        Dim reactive As Boolean = Calibration_Stage_R <> 0
+        If reactive Then Cal_NO_R_Click(sender, e)
+        Next_Cal_Stage(reactive)
+    End Sub
+
+    ''' <summary>
+    ''' Tells the line to set for the next stage and unlocks its boxes. After the last stage the meter
+    ''' leaves calibration mode as the reactive finish does, ready for Save to EEPROM or a new calibration.
+    ''' </summary>
+    Private Sub Next_Cal_Stage(ByVal reactive As Boolean)
+        If reactive Then
+            If Calibration_Stage_R = 2 Then
+                Show_Cal_Stage("Reactive Calibration Stage 2", C2_Voltage_R, C2_Current_R, C2_PF_R, "Reactive Power Offset")
+                Exit Sub
+            End If
+        ElseIf Not mul_cal_point Then
+            Calibration_Stage = Calibration_Stage + 1
+            If Calibration_Stage = 2 Then
+                Show_Cal_Stage("Calibration Stage 2", C2_Voltage, C2_Current, C2_PF, "Phase, Current Gain, Active Power Offset, Reactive Power Gain, Reactive CF Pulse Rate")
+                Exit Sub
+            End If
+            ' The single point run ends through the reactive finish.
+            Calibration_Stage_R = 2
+            Cal_NO_R_Click(Nothing, Nothing)
+        Else
+            Calibration_Stage = Calibration_Stage + 1
+            Select Case Calibration_Stage
+                Case 2 : Show_Cal_Stage("Active Calibration Stage 2", C2_Voltage, C2_Current, C2_PF, "Phase Compensation")
+                Case 3 : Show_Cal_Stage("Active Calibration Stage 3", C3_Voltage, C3_Current, C3_PF, "Active Power Offset")
+                Case 4 : Show_Cal_Stage("Active Calibration Stage 4", C4_Voltage, C4_Current, C4_PF, "Current Gain and Offset, CF Pulse Rate")
+                Case Else
+                    Calibration_Stage_R = 1
+                    Show_Cal_Stage("Reactive Calibration Stage 1", C2_Voltage, C2_Current, C2_PF, "Reactive Power Gain, Reactive CF Pulse Rate")
+            End Select
+            Exit Sub
+        End If
+        cal_in_prog = False
+        Initiate_YES.Enabled = False
+        Initiate_NO.Enabled = False
+        Cal_Stage.Text = "Initiate Calibration Process ?"
+    End Sub
+
+    Private Sub Show_Cal_Stage(ByVal stage As String, ByVal volts As TextBox, ByVal amps As TextBox, ByVal pf As TextBox, ByVal calibrates As String)
+        Cal_Stage.Text = "*Proceed with " & stage & " Initiation?" & vbCr & "*Please set the line parameters to V=" & volts.Text & " and I=" & amps.Text & " at PF=" & pf.Text & " ." & vbCr & "*This stage calibrates " & calibrates
+        volts.ReadOnly = False
+        amps.ReadOnly = False
+        volts.BackColor = Color.White
+        amps.BackColor = Color.White
+    End Sub
     ''' <summary>
     ''' Measures reactive power at the stage 1 point, then derives and writes PHA_VAR_GAIN,
     ''' PHA_VAR_GLSB and the reactive CF numerator and denominator.

@@ -33,11 +33,34 @@ Public Class FormDriver
 
     ''' <summary>Refresh List, choose the meter's port, and wait until the meter is detected.</summary>
     Public Sub Connect(meter As MeterLine)
-        Form.RefreshList.PerformClick()
+        Press(Form.RefreshList)
         Form.SelectCom1.DroppedDown = False
         Form.SelectCom1.SelectedItem = meter.Port
+        Assert.True(Form.SerialPort1.IsOpen)
         Assert.True(PumpUntil(Function() Form.Meter_Present.Text = "Meter Detected"), "meter not detected")
     End Sub
+
+    ''' <summary>Opens the button's tab, as a user must, and clicks the button.</summary>
+    Public Sub Press(button As Button)
+        Dim parent As Control = button.Parent
+        Do Until TypeOf parent Is TabPage
+            parent = parent.Parent
+        Loop
+        Form.Power_cal.SelectedTab = DirectCast(parent, TabPage)
+        button.PerformClick()
+    End Sub
+
+    ''' <summary>Every register as debug mode reads it from the meter: name, "0x..." value.</summary>
+    Public Function Registers() As Dictionary(Of String, String)
+        If Form.Debug_button.Text = "Enter Debug Mode" Then Press(Form.Debug_button)
+        Press(Form.RefreshAll)
+        Dim result As New Dictionary(Of String, String)
+        For row = 0 To CInt(Form.RegView.Rows.Count) - 1
+            Dim name = Form.RegView.Item("regs", row).Value
+            If name IsNot Nothing Then result(CStr(name)) = CStr(Form.RegView.Item("value", row).Value)
+        Next
+        Return result
+    End Function
 
     ''' <summary>Processes the form's messages for the given time.</summary>
     Public Sub Pump(milliseconds As Integer)
@@ -114,7 +137,7 @@ Public Class MeterLine
     ''' <summary>Ends the stand-in; the program must have closed the port first.</summary>
     Public Sub [Stop]()
         Answering(True)
-        socat.Kill()
+        Process.Start("kill", socat.Id.ToString()).WaitForExit()
         socat.WaitForExit()
     End Sub
 
