@@ -153,10 +153,7 @@ Public Class CalibrationTests
                 (form.Line_Freq_Enter, "", "50", "Enter Valid parameter value"),
                 (form.Line_Freq_Enter, "fifty", "50", "Enter Valid parameter value")}
             For Each entry In cases
-                driver.Messages.Clear()
-                entry.Item1.Text = entry.Item2
-                Assert.Equal(entry.Item3, entry.Item1.Text)
-                Assert.Equal({entry.Item4}, driver.Messages)
+                driver.AssertResets(entry.Item1, entry.Item2, entry.Item3, entry.Item4)
             Next
 
             driver.Messages.Clear()

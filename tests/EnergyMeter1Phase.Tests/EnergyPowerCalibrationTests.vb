@@ -20,9 +20,7 @@ Public Class EnergyPowerCalibrationTests
             Assert.Equal("0x0F", after("PHA_DELAY"))
             Assert.Equal("0x814B", after("CFNUM_REACTIVE"))
 
-            form.Act_cal_val_1.Text = "400"
-            Assert.Equal({"Please enter value with in range +/- 300%"}, driver.Messages)
-            Assert.Equal("0.0", form.Act_cal_val_1.Text)
+            driver.AssertResets(form.Act_cal_val_1, "400", "0.0", "Please enter value with in range +/- 300%")
 
             driver.Press(form.Save)
             Dim saved = driver.Registers()
@@ -83,10 +81,7 @@ Public Class EnergyPowerCalibrationTests
                 (form.F_CAL_VAR_IP, "40000", "2078.460", "Reactive Power is out of Calibration input range"),
                 (form.F_CAL_V_E, "abc", "0.00", "Enter a valid error percentage")}
             For Each entry In cases
-                driver.Messages.Clear()
-                entry.Item1.Text = entry.Item2
-                Assert.Equal(entry.Item3, entry.Item1.Text)
-                Assert.Equal({entry.Item4}, driver.Messages)
+                driver.AssertResets(entry.Item1, entry.Item2, entry.Item3, entry.Item4)
             Next
             Assert.Equal("1200", form.F_CAL_W_PF_IP.Text)
             driver.Messages.Clear()

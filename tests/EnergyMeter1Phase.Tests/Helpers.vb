@@ -40,6 +40,14 @@ Public Class FormDriver
         Assert.True(PumpUntil(Function() Form.Meter_Present.Text = "Meter Detected"), "meter not detected")
     End Sub
 
+    ''' <summary>Types an entry into a box, which must reset it to the value given, with the message.</summary>
+    Public Sub AssertResets(box As TextBox, entry As String, reset As String, message As String)
+        Messages.Clear()
+        box.Text = entry
+        Assert.Equal(reset, box.Text)
+        Assert.Equal({message}, Messages)
+    End Sub
+
     ''' <summary>Opens the button's tab, as a user must, and clicks the button.</summary>
     Public Sub Press(button As Button)
         Dim parent As Control = button.Parent
