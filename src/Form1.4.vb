@@ -555,24 +555,24 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub C3_Current_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C3_Current.TextChanged
-        ' Stage 3 measures below the stage 1 current; the reset value C1/100 passes when the handler
-        ' runs again.
-        If IsNumeric(C3_Current.Text) = False And C3_Current.Text <> "" Then
-            C3_Current.Text = Val(C1_Current.Text) / 100
-            MsgBox("Enter Valid parameter value")
-        ElseIf Val(C3_Current.Text) >= Val(C1_Current.Text) Then
-            C3_Current.Text = Val(C1_Current.Text) / 100
-            MsgBox("Phase 3 Calibration current has to be lesser than that of Phase 1")
-        End If
+        ' Stage 3 measures below the stage 1 current.
+        Keep_Below_C1(C3_Current, 100, "Phase 3")
     End Sub
     Private Sub C4_Current_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C4_Current.TextChanged
-        ' Stage 4 divides by (C1/C4)^2 - 1, so C4 must stay below C1; the reset value is C1/10.
-        If IsNumeric(C4_Current.Text) = False And C4_Current.Text <> "" Then
-            C4_Current.Text = Val(C1_Current.Text) / 10
+        ' Stage 4 divides by (C1/C4)^2 - 1, so C4 must stay below C1.
+        Keep_Below_C1(C4_Current, 10, "Phase 4")
+    End Sub
+    ''' <summary>
+    ''' A low-current stage stays below the stage 1 current. The reset value C1/divisor passes when
+    ''' the handler runs again.
+    ''' </summary>
+    Private Sub Keep_Below_C1(ByVal box As TextBox, ByVal divisor As Integer, ByVal phase As String)
+        If IsNumeric(box.Text) = False And box.Text <> "" Then
+            box.Text = Val(C1_Current.Text) / divisor
             MsgBox("Enter Valid parameter value")
-        ElseIf Val(C4_Current.Text) >= Val(C1_Current.Text) Then
-            C4_Current.Text = Val(C1_Current.Text) / 10
-            MsgBox("Phase 4 Calibration current has to be lesser than that of Phase 1")
+        ElseIf Val(box.Text) >= Val(C1_Current.Text) Then
+            box.Text = Val(C1_Current.Text) / divisor
+            MsgBox(phase & " Calibration current has to be lesser than that of Phase 1")
         End If
     End Sub
     Private Sub C1_PF_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1_PF.TextChanged
