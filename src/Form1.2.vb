@@ -148,10 +148,10 @@ Partial Public Class Form1
                             MeterRegs(row_count).RegLength = currentField
                             RegView.Item("length", row_count - 1).Value = currentField
                         End If
-                        ' The name token also resets monitoring, so every register starts
-                        ' unmonitored.
+                        ' With the name token, the attribute comes from the row's "attr=R/W" token,
+                        ' and monitoring is reset, so every register starts unmonitored.
                         If field_count = 5 Then
-                            If String.Compare(currentField, "attr=R/W") = 1 Then
+                            If Array.IndexOf(currentRow, "attr=R/W") >= 0 Then
                                 MeterRegs(row_count).RegAttr = True
                                 RegView.Item("attrb", row_count - 1).Value = "R/W"
                             Else
@@ -169,6 +169,7 @@ Partial Public Class Form1
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
             End Try
         End While
+        reader.Close()
         ' Upper bound of the 1-based monitoring loop.
         num_regs = row_count
     End Sub
@@ -198,7 +199,12 @@ Partial Public Class Form1
         If (SerialPort1.IsOpen = False) Then
             SerialPort1.PortName = SelectCom1.SelectedItem
 
-            SerialPort1.Open()
+            Try
+                SerialPort1.Open()
+            Catch ex As Exception When TypeOf ex Is IOException Or TypeOf ex Is UnauthorizedAccessException
+                MsgBox(ex.Message)
+                Exit Sub
+            End Try
             Status.Text = ""
             EnterCalibration.Enabled = True
 

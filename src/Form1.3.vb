@@ -276,8 +276,8 @@ Partial Public Class Form1
 
         data = ""
         ' The reply's bytes are reordered, keeping each digit pair intact, so "3412" becomes
-        ' "1234". This assumes an even number of digits.
-        For ind = 0 To count - 1 Step 2
+        ' "1234". An odd last character, as a timeout leaves, is not paired.
+        For ind = 0 To count - 2 Step 2
             data += DATA_ARRAY(count - (ind + 2))
             data += DATA_ARRAY(count - (ind + 1))
         Next

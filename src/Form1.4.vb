@@ -43,6 +43,7 @@ Partial Public Class Form1
         If Cal_Phase(1).App_Power_raw > &H7FFFFFFFFFFFFFFFL Then
             MsgBox("Negetive Apparent Power Registered. Aborting Calibration")
             Abort_Cal()
+            Exit Sub
         End If
 
         Cal_prog.Value += 5
@@ -50,6 +51,7 @@ Partial Public Class Form1
         If Cal_Phase(1).Act_Power_raw > &H7FFFFFFFFFFFFFFFL Then
             MsgBox("Negetive Active Power Registered. Aborting Calibration")
             Abort_Cal()
+            Exit Sub
         End If
 
         Cal_prog.Value += 5
@@ -64,7 +66,7 @@ Partial Public Class Form1
 
         ''''''
         'Calibration of Register CTRL1.V_RMS_GLSB
-        V_2 = (Val(C1_Voltage.Text) * 32678.0F / VLSB) / Math.Sqrt(Cal_Phase(1).V_RMS_RAW_2 / 65536)
+        V_2 = (Val(C1_Voltage.Text) * 32768.0F / VLSB) / Math.Sqrt(Cal_Phase(1).V_RMS_RAW_2 / 65536)
         If V_2 > 65535 Then V_2 = 65535
         V_RMS_GLSB = Convert.ToUInt16(V_2)
         'Calibration of Register CTRL2.V_RMS_OFF
@@ -262,7 +264,7 @@ Partial Public Class Form1
         I_RMS_OFF = CType(Int(V_2), Int16) : Cal_prog.Value += 5
 
         'Calibration of Register CTRL2.I_RMS_GLSB
-        V_2 = ((Val(C1_Current.Text) * 32678.0F / ILSB) / Math.Sqrt((Cal_Phase(1).I_RMS_RAW_2 / 65536) + (I_RMS_OFF)))
+        V_2 = ((Val(C1_Current.Text) * 32768.0F / ILSB) / Math.Sqrt((Cal_Phase(1).I_RMS_RAW_2 / 65536) + (I_RMS_OFF)))
 
         If V_2 > 65535 Then V_2 = 65535
         I_RMS_GLSB = Convert.ToUInt16(V_2) : Cal_prog.Value += 5
@@ -290,8 +292,8 @@ Partial Public Class Form1
         'Actual_Energy_Reg_Value in Hz_1
         temp1 = å_Act_Eng_Q1_Q4_RAW / (Val(LINE_CYC_NUM.Text) * 256)
 
-        ' Equal theoretical and measured rates give 2 times 32678 = 65356.
-        temp2 = ((temp0 * 2 * 32678) / temp1) : Cal_prog.Value += 10
+        ' Equal theoretical and measured rates give 2 times 32768 = 65536, held to 65535 below.
+        temp2 = ((temp0 * 2 * 32768) / temp1) : Cal_prog.Value += 10
 
 
         If Math.Sign(temp2) >= 0 Then

@@ -47,7 +47,7 @@ Partial Public Class Form1
 
     Private Sub C2_Voltage_R_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C2_Voltage_R.TextChanged
         If Not IsNumeric(C2_Voltage_R.Text) And C2_Voltage_R.Text <> "" Then
-            C2_Voltage.Text = "240"
+            C2_Voltage_R.Text = "240"
             Exit Sub
         ElseIf Val(C2_Voltage_R.Text) = Val(C1_Voltage.Text) Then
         Else
@@ -317,13 +317,13 @@ Partial Public Class Form1
         Cal_prog.Value = Cal_prog.Value + 5
 
         temp_var = 2 ^ 15 * 1000 * (Val(C2_Voltage.Text) * Val(C2_Current.Text) * 0.8660254037 / PLSB) / (Cal_Phase_R(1).React_Power_raw / (64 * Cal_Phase_R(1).LINE_CYC_NUM))
-        If temp_var > (2 ^ 16 - 1) Then
-            temp_var = (2 ^ 16) - 1
-        End If
         ' Only an entry of exactly 50 applies this scale. Any other frequency leaves the value
         ' unscaled.
         If Val(Line_Freq_Enter.Text) = 50 Then
             temp_var = temp_var / (0.8342)
+        End If
+        If temp_var > (2 ^ 16 - 1) Then
+            temp_var = (2 ^ 16) - 1
         End If
         VAR_GLSB = CType(temp_var, UInt16)
         Cal_prog.Value = Cal_prog.Value + 5
@@ -333,7 +333,7 @@ Partial Public Class Form1
         ' Raw reactive energy per (line cycles * 256). With 256 cycles the divisor is 65536.
         temp_cfd = Act_Energy_raw / (Val(LINE_CYC_NUM.Text) * 256)
 
-        temp_num = temp_cfn * 32678 / temp_cfd
+        temp_num = temp_cfn * 32768 / temp_cfd
 
         Cal_prog.Value = Cal_prog.Value + 5
         If Val(Line_Freq_Enter.Text) = 50 Then
@@ -452,7 +452,7 @@ Partial Public Class Form1
                 End If
                 len_value = send_new_value.Length
                 send_new_value = "0x" & (send_new_value.Substring(2, len_value - 2)).ToUpper
-                If Not (IsNumeric(Val(HexToBCD_reg(send_new_value.Substring(2, len_value - 2))))) Then
+                If Not (IsNumeric(HexToBCD_reg(send_new_value.Substring(2, len_value - 2)))) Then
                     Read_cmd_Send(RegView("regs", e.RowIndex).Value)
                     RegView("value", e.RowIndex).Value = GetData().Trim
                 ElseIf ((len_value - 2) > ((Val((MeterRegs(e.RowIndex + 1)).RegLength)) * 2)) Then

@@ -53,6 +53,7 @@ Partial Public Class Form1
         If Cal_Phase(1).App_Power_raw > 9223372036854775807 Then
             MsgBox("Negetive Apparent Power Registered. Aborting Calibration")
             Abort_Cal()
+            Exit Sub
         End If
         Cal_prog.Value = Cal_prog.Value + 5
         Read_cmd_Send("PHA_W_RAW")
@@ -60,6 +61,7 @@ Partial Public Class Form1
         If Cal_Phase(1).Act_Power_raw > 9223372036854775807 Then
             MsgBox("Negetive Active Power Registered. Aborting Calibration")
             Abort_Cal()
+            Exit Sub
         End If
         Cal_prog.Value = Cal_prog.Value + 5
         '*********************************************************
@@ -75,7 +77,7 @@ Partial Public Class Form1
         Cal_Phase(1).LINE_CYC_NUM = Val(LINE_CYC_NUM.Text)
         ' The raw register holds the squared RMS scaled by 65536, so the square root of raw /
         ' 65536 gives the RMS count. For example, a raw value of 655360000 gives 100.
-        F_GAIN_temp = Val(C1_Voltage.Text) * 32678 / VLSB / Math.Sqrt(Cal_Phase(1).V_RMS_RAW_2 / 65536)
+        F_GAIN_temp = Val(C1_Voltage.Text) * 32768 / VLSB / Math.Sqrt(Cal_Phase(1).V_RMS_RAW_2 / 65536)
         ' The value is capped at 65535 so that Convert.ToUInt16 does not overflow from above.
         ' Convert.ToUInt16 rounds to the nearest integer, with halves going to even.
         If F_GAIN_temp > 65535 Then
@@ -163,7 +165,7 @@ Partial Public Class Form1
         'Choose PULSE per Kilo Watthour.
         CF_DEN_base = Energy_1 / (Val(LINE_CYC_NUM.Text) * 256)
 
-        CF_NUM_TEMP = CF_NUM_base * 2 * 32678 / CF_DEN_base
+        CF_NUM_TEMP = CF_NUM_base * 2 * 32768 / CF_DEN_base
         Cal_prog.Value = Cal_prog.Value + 10
         If Math.Sign(CF_NUM_TEMP) >= 0 Then
             If CF_NUM_TEMP > 65535 Then
@@ -216,7 +218,7 @@ Partial Public Class Form1
         Dim Energy_2 As Double = 0
         Dim CF_NUM_R_temp As Double = 0
         Dim CF_DEN_R_temp As Double = 0
-        Dim React_Offset As Double = 0
+        Dim React_Offset As Double = 2 ^ 64 - 1
         Dim W_OFF_temp As Double = 0
 
         'Calibration for Phase 2 (Single Phase)
@@ -283,7 +285,7 @@ Partial Public Class Form1
 
 
         'Locate the Current Gain
-        W_OFF_temp = Val(C1_Current.Text) * 32678 / ILSB / Math.Sqrt(Cal_Phase(1).I_RMS_RAW_2 / 65536 + I_RMS_OFF)
+        W_OFF_temp = Val(C1_Current.Text) * 32768 / ILSB / Math.Sqrt(Cal_Phase(1).I_RMS_RAW_2 / 65536 + I_RMS_OFF)
         If W_OFF_temp > 65535 Then
             W_OFF_temp = 65535
         End If
@@ -324,7 +326,7 @@ Partial Public Class Form1
         CF_NUM_R_base = 2 ^ 32 * Val(Meter_Const_Enter.Value) * 0.8660254037 * Val(C2_Voltage.Text) * Val(C2_Current.Text) / (3600 * 1000) / (32 * 240)
         'Choose PULSE per Kilo Watthour.
         CF_DEN_R_base = Energy_2 / (Val(LINE_CYC_NUM.Text) * 256)
-        CF_NUM_R_temp = CF_NUM_R_base * 32678 / CF_DEN_R_base
+        CF_NUM_R_temp = CF_NUM_R_base * 32768 / CF_DEN_R_base
         Cal_prog.Value = Cal_prog.Value + 5
         If Math.Sign(CF_NUM_R_temp) >= 0 Then
             If CF_NUM_R_temp > 65535 Then
@@ -376,9 +378,9 @@ Partial Public Class Form1
                 Cal_status.Value = Cal_status.Value + 5
                 'Active
                 Load_Start = Load_Start / (Convert.ToDouble(Meter_const_num.Value) * Val(Max_Volt_NL.Text) * Val(Start_Curr_NL.Text))
-                ' Convert.ToUInt16 rounds the seconds to a whole number before they are split into
-                ' minutes and seconds.
-                Load_Start = Convert.ToUInt16(Load_Start)
+                ' Math.Round rounds the seconds to a whole number (halves to even) before they are
+                ' capped and split into minutes and seconds.
+                Load_Start = Math.Round(Load_Start)
                 ' The cap of 15359 keeps the minute count within a Byte: 15359 seconds gives 255
                 ' minutes and 59 seconds. For example, a constant of 6400, 240 V and 0.2 A give
                 ' 3.6e9 / 307200 = 11718.75, which rounds to 11719 and splits into 195 minutes and
@@ -519,7 +521,7 @@ Partial Public Class Form1
                 ' At PF 0.5 a reported error of e% means the meter sees cos = 0.5 * (1 + e/100) =
                 ' 0.5 + e/200. The angle is recovered from that. For example, e = 0 gives exactly
                 ' 60 degrees and no change, while e = +2 gives acos(0.51), about 59.34 degrees.
-                Load_Ratio_temp = ((Math.Acos(0.5 + (Load_Ratio_temp / 200)) * 180) / Math.PI)
+                Load_Ratio_temp = ((Math.Acos(Math.Min(0.5 + (Load_Ratio_temp / 200), 1)) * 180) / Math.PI)
                 'Push the Sample Anlge
                 If Load_Ratio_temp > 90 Then
                     Load_Ratio_temp = Load_Ratio_temp - 180

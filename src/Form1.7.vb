@@ -22,9 +22,9 @@ Partial Public Class Form1
     ' For Reactive Power calibration
     Private Sub F_CAL_VAR_D_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles F_CAL_VAR_D.CheckedChanged
         ' The VAR button is enabled only if one of the active-power options is checked at that
-        ' moment; if neither is, only the message is shown and the button keeps its state. This
-        ' runs both when F_CAL_VAR_D is checked and when it is unchecked.
-        If F_CAL_W_D.Checked = True Or F_CAL_W_PF_D.Checked = True Then
+        ' moment; if neither is, only the message is shown and the button keeps its state.
+        ' Unchecking F_CAL_VAR_D always disables the button.
+        If F_CAL_W_D.Checked = True Or F_CAL_W_PF_D.Checked = True Or F_CAL_VAR_D.Checked = False Then
             If F_CAL_VAR_D.Checked = True Then
                 F_CAL_VAR_B.Enabled = True
                 MsgBox("Make sure to have input set at PF = 0.5 LAG. Enter this Calibration only after Active Power Calibration with both PF")
@@ -198,6 +198,10 @@ Partial Public Class Form1
         Dim error_preentage As Single = 0
         If SerialPort1.IsOpen = True Then 'Checks for COM Communication
             If Meter_Present.Text = "Meter Detected" Then 'Checks for Meter Presence
+                If Val(F_CAL_V_IP.Text) = 0 Then
+                    MsgBox("Voltage is out of Calibration input range")
+                    Exit Sub
+                End If
                 F_CAL_V_P.Visible = True
                 F_CAL_V_P.Minimum = 0
                 ' Maximum is 120 because each step adds 30 and resets to 0 once the value reaches
@@ -350,6 +354,10 @@ Partial Public Class Form1
         Dim error_preentage As Single = 0
         If SerialPort1.IsOpen = True Then 'Checks for COM Communication
             If Meter_Present.Text = "Meter Detected" Then 'Checks for Meter Presence
+                If Val(F_CAL_I_IP.Text) = 0 Then
+                    MsgBox("Current is out of Calibration input range")
+                    Exit Sub
+                End If
                 F_CAL_I_P.Visible = True
                 F_CAL_I_P.Minimum = 0
                 F_CAL_I_P.Maximum = 120
@@ -474,6 +482,10 @@ Partial Public Class Form1
         Dim error_preentage As Single = 0
         If SerialPort1.IsOpen = True Then 'Checks for COM Communication
             If Meter_Present.Text = "Meter Detected" Then 'Checks for Meter Presence
+                If Val(F_CAL_W_IP.Text) = 0 Then
+                    MsgBox("Active Power is out of Calibration input range")
+                    Exit Sub
+                End If
                 F_CAL_W_P.Visible = True
                 F_CAL_W_P.Minimum = 0
                 F_CAL_W_P.Maximum = 120

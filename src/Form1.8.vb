@@ -38,6 +38,10 @@ Partial Public Class Form1
         ' Nothing is sent unless the port is open and the detection label matches this exact text.
         If SerialPort1.IsOpen = True Then
             If Meter_Present.Text = "Meter Detected" Then
+                If Val(F_CAL_W_PF_IP.Text) = 0 Then
+                    MsgBox("Active Power is out of Calibration input range")
+                    Exit Sub
+                End If
                 F_CAL_W_PF_P.Visible = True
                 F_CAL_W_PF_P.Minimum = 0
                 ' The maximum is 120 and each step adds 30. The value is reset to 0 once it
@@ -90,7 +94,7 @@ Partial Public Class Form1
                     ' The measured error is taken to come from a phase shift at power factor 0.5.
                     ' It gives cos(phi + theta) = 0.5 * (1 + error/100). An error of 0 gives 60
                     ' degrees. An error of +1% gives ACos(0.505), about 59.7 degrees.
-                    gainvalue = ACos(0.5 + gainvalue / 200) * 180 / PI ' fai + theata in degree
+                    gainvalue = ACos(Min(0.5 + gainvalue / 200, 1)) * 180 / PI ' fai + theata in degree
                     ' The angle is folded into -90 to 90 degrees, so the correction has the
                     ' smaller magnitude.
                     If gainvalue > 90 Then
@@ -166,6 +170,10 @@ Partial Public Class Form1
         gainvalue = 0
         If SerialPort1.IsOpen = True Then
             If Meter_Present.Text = "Meter Detected" Then
+                If Val(F_CAL_VAR_IP.Text) = 0 Then
+                    MsgBox("Reactive Power is out of Calibration input range")
+                    Exit Sub
+                End If
                 F_CAL_VAR_P.Visible = True
                 F_CAL_VAR_P.Minimum = 0
                 F_CAL_VAR_P.Maximum = 120

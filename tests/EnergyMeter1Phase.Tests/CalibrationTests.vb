@@ -52,8 +52,8 @@ Public Class CalibrationTests
             Assert.Equal("0x00", first("CAL_CONTROL"))
             meter.SetLine(240, 10, 1, 50)
             driver.Registers()
-            Assert.InRange(Val(form.Vr.Text), 239, 241)
-            Assert.InRange(Val(form.Ir.Text), 9.95, 10.05)
+            Assert.Equal("240.0", form.Vr.Text)
+            Assert.Equal("10.00", form.Ir.Text)
             Assert.InRange(Val(form.Pact.Text), 2.39, 2.41)
 
             meter.SetLine(250, 10, 1, 50)
@@ -94,11 +94,35 @@ Public Class CalibrationTests
 
             StartCalibration(driver, True)
             For stage = 1 To 6
-                If stage = 3 Then form.Initiate_YES.PerformClick() Else form.Initiate_NO.PerformClick()
+                If stage = 5 Then meter.SetLine(240, 10, 0.9, 50)
+                If stage = 3 Or stage = 5 Then form.Initiate_YES.PerformClick() Else form.Initiate_NO.PerformClick()
             Next
             Assert.False(form.Initiate_NO.Enabled)
-            Assert.Equal("0x00", driver.Registers()("CAL_CONTROL"))
+            Dim skipped = driver.Registers()
+            Assert.Equal("0x00", skipped("CAL_CONTROL"))
+            Assert.Equal("0xFFFF", skipped("PHA_VAR_GLSB"))
             StartCalibration(driver, False)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NegativeActivePowerAbortsStageOneBeforeAnyGainIsWritten()
+        Using meter As New MeterLine(240, 10, -0.5, 50), driver As New FormDriver()
+            Dim form = driver.Form
+            driver.Connect(meter)
+            Dim before = driver.Registers()
+            For Each multi In {False, True}
+                StartCalibration(driver, multi)
+                driver.Messages.Clear()
+                form.Initiate_YES.PerformClick()
+                Assert.Equal({"Negetive Active Power Registered. Aborting Calibration"}, driver.Messages)
+                Assert.False(form.Initiate_YES.Enabled)
+                Dim after = driver.Registers()
+                Assert.Equal("0x00", after("CAL_CONTROL"))
+                For Each gain In {"PHA_V_RMS_GLSB", "PHA_W_GLSB", "PHA_VA_GLSB"}
+                    Assert.Equal(before(gain), after(gain))
+                Next
+            Next
         End Using
     End Sub
 
@@ -155,6 +179,10 @@ Public Class CalibrationTests
             For Each entry In cases
                 driver.AssertResets(entry.Item1, entry.Item2, entry.Item3, entry.Item4)
             Next
+            driver.Messages.Clear()
+            form.C2_Voltage_R.Text = "abc"
+            Assert.Equal("240", form.C2_Voltage_R.Text)
+            Assert.Empty(driver.Messages)
 
             driver.Messages.Clear()
             form.Cal_I.Text = "15"

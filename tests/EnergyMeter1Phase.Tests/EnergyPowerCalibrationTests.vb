@@ -20,6 +20,10 @@ Public Class EnergyPowerCalibrationTests
             Assert.Equal("0x0F", after("PHA_DELAY"))
             Assert.Equal("0x814B", after("CFNUM_REACTIVE"))
 
+            form.Act_cal_val_2.Text = "150"
+            driver.Press(form.Act_cal_2)
+            Assert.Equal("0x8F", driver.Registers()("PHA_DELAY"))
+
             driver.AssertResets(form.Act_cal_val_1, "400", "0.0", "Please enter value with in range +/- 300%")
 
             driver.Press(form.Save)
@@ -28,6 +32,12 @@ Public Class EnergyPowerCalibrationTests
             Assert.Equal("0x0A", saved("NO_LOAD_SEC"))
             Assert.Equal("0x0C80", saved("METER_CONSTANT"))
             Assert.True(IO.File.ReadAllLines(IO.Path.Combine(meter.Folder, "eeprom.txt")).Contains("NO_LOAD_SEC 10"))
+
+            form.Start_Curr_NL.Text = "0"
+            driver.Press(form.Save)
+            saved = driver.Registers()
+            Assert.Equal("0xFF", saved("NO_LOAD_MIN"))
+            Assert.Equal("0x3B", saved("NO_LOAD_SEC"))
         End Using
     End Sub
 

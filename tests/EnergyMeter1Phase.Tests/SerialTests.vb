@@ -13,6 +13,13 @@ Public Class SerialTests
             Assert.True(form.Big_dis.Visible)
             Assert.False(form.Com_select.Visible)
             Assert.True(form.EnterCalibration.Enabled)
+
+            form.RefreshList.PerformClick()
+            form.SelectCom1.DroppedDown = False
+            meter.Stop()
+            form.SelectCom1.SelectedItem = meter.Port
+            Assert.False(form.SerialPort1.IsOpen)
+            Assert.Single(driver.Messages)
         End Using
     End Sub
 

@@ -14,6 +14,7 @@ Public Class StartTests
                 Assert.Equal(fields(2), grid.Item("addr", row).Value)
                 Assert.Equal(fields(4), grid.Item("regs", row).Value)
                 Assert.Equal(fields(6), grid.Item("length", row).Value)
+                Assert.Equal(If(fields.Contains("attr=R/W"), "R/W", "R"), grid.Item("attrb", row).Value)
             Next
             Assert.Null(grid.Item("regs", lines.Length).Value)
             Assert.Empty(driver.Messages)
