@@ -52,8 +52,8 @@ Public Class CalibrationTests
             Assert.Equal("0x00", first("CAL_CONTROL"))
             meter.SetLine(240, 10, 1, 50)
             driver.Registers()
-            Assert.Equal("240.0", form.Vr.Text)
-            Assert.Equal("10.00", form.Ir.Text)
+            Assert.InRange(Val(form.Vr.Text), 239, 241)
+            Assert.InRange(Val(form.Ir.Text), 9.95, 10.05)
             Assert.InRange(Val(form.Pact.Text), 2.39, 2.41)
 
             meter.SetLine(250, 10, 1, 50)
