@@ -114,20 +114,21 @@ Public Class EnergyPowerCalibrationTests
         End Using
     End Sub
 
-    ''' <summary>Every button of these tabs that talks to the meter.</summary>
-    Private Shared Function MeterButtons(form As Form1) As Button()
+    ''' <summary>Clicks every button of these tabs that talks to the meter; each must show only the message.</summary>
+    Private Shared Sub EachMeterButtonSays(driver As FormDriver, message As String)
+        Dim form = driver.Form
         form.F_CAL_W_D.Checked = True
-        Return {form.Act_cal_1, form.Act_cal_2, form.Reac_cal_1, form.Save, form.F_CAL_V_B, form.F_CAL_I_B, form.F_CAL_W_B, form.Save_Cal}
-    End Function
+        For Each button In {form.Act_cal_1, form.Act_cal_2, form.Reac_cal_1, form.Save, form.F_CAL_V_B, form.F_CAL_I_B, form.F_CAL_W_B, form.Save_Cal}
+            driver.Messages.Clear()
+            driver.Press(button)
+            Assert.Equal({message}, driver.Messages)
+        Next
+    End Sub
 
     <Fact>
     Public Sub WithThePortClosedEachMeterButtonSaysSo()
         Using driver As New FormDriver()
-            For Each button In MeterButtons(driver.Form)
-                driver.Messages.Clear()
-                driver.Press(button)
-                Assert.Equal({"COM Port is not selected"}, driver.Messages)
-            Next
+            EachMeterButtonSays(driver, "COM Port is not selected")
         End Using
     End Sub
 
@@ -137,11 +138,7 @@ Public Class EnergyPowerCalibrationTests
             driver.Connect(meter)
             meter.Answering(False)
             Assert.True(driver.PumpUntil(Function() driver.Form.Meter_Present.Text = "Meter Disconnected", 10))
-            For Each button In MeterButtons(driver.Form)
-                driver.Messages.Clear()
-                driver.Press(button)
-                Assert.Equal({"Unable to establish connection with Meter. Please check connections"}, driver.Messages)
-            Next
+            EachMeterButtonSays(driver, "Unable to establish connection with Meter. Please check connections")
         End Using
     End Sub
 
