@@ -52,7 +52,7 @@ Partial Public Class Form1
     Dim Cal_Phase(5) As CAL_STAGE_PARAM
     Dim Cal_Phase_R(3) As CAL_STAGE_PARAM
 
-    Dim smaple_angle As Double = 5.625
+    Dim sample_angle As Double = 5.625
     Dim init_phase As Boolean = True
 
 #End Region

@@ -247,17 +247,17 @@ Partial Public Class Form1
         Dim char_temp As Char
         Dim count As Short
         Dim data As String
-        Dim reversed_string As String
+        Dim header As String
         Dim DATA_ARRAY(20) As Char
         Dim ind As Integer
 
         data = ""
-        reversed_string = ""
+        header = ""
         ' The first four bytes of every reply are read and dropped before any data is collected.
-        reversed_string += Chr(read_port())
-        reversed_string += Chr(read_port())
-        reversed_string += Chr(read_port())
-        reversed_string += Chr(read_port())
+        header += Chr(read_port())
+        header += Chr(read_port())
+        header += Chr(read_port())
+        header += Chr(read_port())
         count = 0
         ' char_temp starts as Chr(0), so the loop always runs at least once. It stops at the "X"
         ' terminator or at the first timeout.
@@ -426,27 +426,27 @@ Partial Public Class Form1
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_DELAY")
-                Dim temporary As Double
-                temporary = Val(HexToBCD((GetData).Trim))
+                Dim raw_value As Double
+                raw_value = Val(HexToBCD((GetData).Trim))
                 ' Folds the unsigned byte into a signed 8-bit value, for example 200 becomes -56.
-                If temporary > 127 Then
-                    PH_DELAY = temporary - 256
+                If raw_value > 127 Then
+                    PH_DELAY = raw_value - 256
                 Else
-                    PH_DELAY = temporary
+                    PH_DELAY = raw_value
                 End If
 
 
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_W_OFF")
-                temporary = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD((GetData).Trim))
 
                 Sleep(100)
                 ' The value is held in a Double so readings above Int32 range survive until
                 ' folded, for example 4294967295 becomes -1.
-                If (temporary > 2147483647) Then
-                    W_OFF = temporary - 4294967296.0
+                If (raw_value > 2147483647) Then
+                    W_OFF = raw_value - 4294967296.0
                 Else
-                    W_OFF = temporary
+                    W_OFF = raw_value
                 End If
 
                 Cal_prog.Value = Cal_prog.Value + 5
@@ -462,14 +462,14 @@ Partial Public Class Form1
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_VAR_OFF")
-                temporary = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD((GetData).Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
-                If (temporary > 2147483647) Then
-                    VAR_OFF = temporary - 4294967296.0
+                If (raw_value > 2147483647) Then
+                    VAR_OFF = raw_value - 4294967296.0
                 Else
-                    VAR_OFF = temporary
+                    VAR_OFF = raw_value
                 End If
 
                 Read_cmd_Send("PHA_I_RMS_GLSB")
@@ -478,14 +478,14 @@ Partial Public Class Form1
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_I_RMS_OFF")
-                temporary = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD((GetData).Trim))
 
                 Sleep(100)
                 ' Folds the unsigned 16-bit value, for example 65535 becomes -1.
-                If temporary > 32767 Then
-                    I_RMS_OFF = temporary - 65536
+                If raw_value > 32767 Then
+                    I_RMS_OFF = raw_value - 65536
                 Else
-                    I_RMS_OFF = temporary
+                    I_RMS_OFF = raw_value
                 End If
 
                 ' Nineteen steps of 5 bring the bar to 95, which stays within the Maximum of 100

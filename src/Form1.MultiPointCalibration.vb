@@ -9,9 +9,9 @@ Partial Public Class Form1
 
     Private Sub Calibration_Stage_1()
 
-        Dim V_2, total_power_error, å_Act_Eng_Reg, å_Act_Eng_Q1_Q4_RAW_prev As Double
+        Dim V_2, Act_Eng_Reg As Double
 
-        å_Act_Eng_Reg = 0 : å_Act_Eng_Q1_Q4_RAW_prev = 0 : total_power_error = 0
+        Act_Eng_Reg = 0
 
         ' The Cal_prog steps in this method add up to 95. ProgressBar.Value throws
         ' ArgumentOutOfRangeException above Maximum, so added steps must keep the total within
@@ -56,7 +56,7 @@ Partial Public Class Form1
 
         Cal_prog.Value += 5
 
-        Read_cmd_Send("ENERGY_W_L_RAW") : å_Act_Eng_Reg = Val(HexToBCD(GetData.Trim))
+        Read_cmd_Send("ENERGY_W_L_RAW") : Act_Eng_Reg = Val(HexToBCD(GetData.Trim))
         Cal_prog.Value += 5
 
         Cal_prog.Value += 5
@@ -120,7 +120,7 @@ Partial Public Class Form1
         Cal_prog.Enabled = False
     End Sub
     Private Sub Calibration_Stage_2()
-        Dim Max_Act_Power_raw As Double
+        Dim Delay_Samples As Double
         Dim Count As Integer
         'Calibration of Register CTRL1.PH_DELAY
         Count = 0
@@ -151,15 +151,15 @@ Partial Public Class Form1
 
         ' Compares stage 2 active power with stage 1. A ratio of 0.5 gives acos of 60 degrees and
         ' so a delay of 0. A ratio of 0.6 gives about 53.13 degrees, so the value is +6.87 times
-        ' 128 / smaple_angle.
-        Max_Act_Power_raw = ((-(180 * Math.Acos(Cal_Phase(2).Act_Power_raw / Cal_Phase(1).Act_Power_raw) / (Math.PI))) + 60) * 128 / smaple_angle : Cal_prog.Value += 10
+        ' 128 / sample_angle.
+        Delay_Samples = ((-(180 * Math.Acos(Cal_Phase(2).Act_Power_raw / Cal_Phase(1).Act_Power_raw) / (Math.PI))) + 60) * 128 / sample_angle : Cal_prog.Value += 10
 
         ' Clamped to the SByte range, since Convert.ToSByte throws OverflowException outside -128
         ' to 127 and rounds halves to even.
-        If Max_Act_Power_raw > 127 Then Max_Act_Power_raw = 127
-        If Max_Act_Power_raw < -128 Then Max_Act_Power_raw = -128
+        If Delay_Samples > 127 Then Delay_Samples = 127
+        If Delay_Samples < -128 Then Delay_Samples = -128
 
-        PH_DELAY = Convert.ToSByte(Max_Act_Power_raw)
+        PH_DELAY = Convert.ToSByte(Delay_Samples)
         ' Hex of a negative SByte gives its two's-complement byte, so -3 is sent as "FD".
         Write_cmd_Send("PHA_DELAY", Hex(PH_DELAY))
 
@@ -220,7 +220,7 @@ Partial Public Class Form1
         Cal_prog.Enabled = False
     End Sub
     Private Sub Calibration_Stage_4()
-        Dim temp0, temp1, temp2, v_ratio, å_Act_Eng_Q1_Q4_RAW As Double
+        Dim Theoretical_Rate, Actual_Rate, CF_NUM_temp, CF_DEN_temp, Act_Eng_Q1_Q4_RAW As Double
         Dim V_2 As Double
 
         Cal_prog.Visible = True : Cal_prog.Enabled = True : Cal_prog.Value = 0 : Cal_prog.Minimum = 0 : Cal_prog.Maximum = 100
@@ -278,46 +278,46 @@ Partial Public Class Form1
 
         Do
             'Calibration of Register CTRL1.CF_DEN and CF_NUM
-            'Calibration of å_Act_Eng_Q1_Q4_RAW
+            'Calibration of Act_Eng_Q1_Q4_RAW
             Read_cmd_Send("CAL_CONTROL")
         Loop Until (Val(HexToBCD(GetData.Trim)) And &H3) = &H1 : Cal_prog.Value += 10
 
 
-        Read_cmd_Send("ENERGY_W_L_RAW") : å_Act_Eng_Q1_Q4_RAW = Val(HexToBCD(GetData.Trim)) : Cal_prog.Value += 10
+        Read_cmd_Send("ENERGY_W_L_RAW") : Act_Eng_Q1_Q4_RAW = Val(HexToBCD(GetData.Trim)) : Cal_prog.Value += 10
 
 
         'Theoritical Energy Reg Value in Hz
-        temp0 = (&H100000000 * Val(Meter_Const_Enter.Value) * Val(C4_Voltage.Text) * Val(C4_Current.Text)) / 3600000 / 7680
+        Theoretical_Rate = (&H100000000 * Val(Meter_Const_Enter.Value) * Val(C4_Voltage.Text) * Val(C4_Current.Text)) / 3600000 / 7680
 
         'Actual_Energy_Reg_Value in Hz_1
-        temp1 = å_Act_Eng_Q1_Q4_RAW / (Val(LINE_CYC_NUM.Text) * 256)
+        Actual_Rate = Act_Eng_Q1_Q4_RAW / (Val(LINE_CYC_NUM.Text) * 256)
 
         ' Equal theoretical and measured rates give 2 times 32768 = 65536, held to 65535 below.
-        temp2 = ((temp0 * 2 * 32768) / temp1) : Cal_prog.Value += 10
+        CF_NUM_temp = ((Theoretical_Rate * 2 * 32768) / Actual_Rate) : Cal_prog.Value += 10
 
 
-        If Math.Sign(temp2) >= 0 Then
-            If temp2 > 65535 Then temp2 = 65535
+        If Math.Sign(CF_NUM_temp) >= 0 Then
+            If CF_NUM_temp > 65535 Then CF_NUM_temp = 65535
         End If
 
         ' Log base 2 of the rate ratio plus one, so a theoretical rate four times the measured one
         ' gives 3.
-        v_ratio = (Math.Log(temp0 / temp1, 2)) + 1 : Cal_prog.Value += 5
+        CF_DEN_temp = (Math.Log(Theoretical_Rate / Actual_Rate, 2)) + 1 : Cal_prog.Value += 5
 
 
         ' Negative ratios become 1 and anything above 255 is capped, so Convert.ToByte cannot
         ' overflow. It rounds halves to even, so 2.5 becomes 2.
-        If Math.Sign(v_ratio) >= 0 Then
-            If v_ratio > 255 Then v_ratio = 255
+        If Math.Sign(CF_DEN_temp) >= 0 Then
+            If CF_DEN_temp > 255 Then CF_DEN_temp = 255
         Else
-            v_ratio = 1
+            CF_DEN_temp = 1
         End If
 
-        v_ratio = Convert.ToByte(v_ratio) : Cal_prog.Value += 10
+        CF_DEN_temp = Convert.ToByte(CF_DEN_temp) : Cal_prog.Value += 10
 
         'Calibration of Register CTRL1.CF_DEN and CF_NUM
-        CF_NUM = Convert.ToUInt16(temp2)
-        CF_DEN = Convert.ToByte(v_ratio) : Cal_prog.Value += 20
+        CF_NUM = Convert.ToUInt16(CF_NUM_temp)
+        CF_DEN = Convert.ToByte(CF_DEN_temp) : Cal_prog.Value += 20
 
         Write_cmd_Send("CFNUM", Hex(CF_NUM)) : Cal_prog.Value += 10
         Write_cmd_Send("CFDEN", Hex(CF_DEN))
@@ -347,35 +347,35 @@ Partial Public Class Form1
     ''' Same parse as HexToBCD, but a non-hex character returns the text "FF" instead of "0".
     ''' </summary>
     Private Function HexToBCD_reg(ByVal hex As String) As String
-        Dim zTemp As Short
-        Dim zHex_len As Short
-        Dim temp2 As ULong
-        Dim Hexbody() As Char
-        Dim temp1 As Short
-        temp2 = &H0S
+        Dim digit As Short
+        Dim last_index As Short
+        Dim value As ULong
+        Dim hex_chars() As Char
+        Dim ind As Short
+        value = &H0S
 
-        ReDim Hexbody(20)
+        ReDim hex_chars(20)
 
         'Bits Byte spl
-        zHex_len = hex.Length - 1
-        Hexbody = CType(hex, Char())
-        For temp1 = 0 To zHex_len
-            zTemp = 0
-            If (Char.IsDigit(Hexbody(temp1))) Then
-                zTemp = Asc(Hexbody(temp1)) - &H30S
-            ElseIf ((Asc(Hexbody(temp1)) >= &H41S) And (Asc(Hexbody(temp1)) <= &H46S)) Then
-                zTemp = Asc(Hexbody(temp1)) - &H41S + 10
-            ElseIf ((Asc(Hexbody(temp1)) >= &H61S) And (Asc(Hexbody(temp1)) <= &H66S)) Then
-                zTemp = (Asc(Hexbody(temp1)) - &H61S) + 10
+        last_index = hex.Length - 1
+        hex_chars = CType(hex, Char())
+        For ind = 0 To last_index
+            digit = 0
+            If (Char.IsDigit(hex_chars(ind))) Then
+                digit = Asc(hex_chars(ind)) - &H30S
+            ElseIf ((Asc(hex_chars(ind)) >= &H41S) And (Asc(hex_chars(ind)) <= &H46S)) Then
+                digit = Asc(hex_chars(ind)) - &H41S + 10
+            ElseIf ((Asc(hex_chars(ind)) >= &H61S) And (Asc(hex_chars(ind)) <= &H66S)) Then
+                digit = (Asc(hex_chars(ind)) - &H61S) + 10
             Else
                 'Error Situation
                 StatusCalibration.Text = "Error converting Hex to BCD!"
                 Beep()
                 Return ("FF")
             End If
-            temp2 = temp2 * 16 + zTemp
-        Next temp1
-        Return Convert.ToString(temp2)
+            value = value * 16 + digit
+        Next ind
+        Return Convert.ToString(value)
     End Function
     ''' <summary>
     ''' Parses hex text into its decimal value as a string, so "1A" gives "26". Any non-hex
@@ -383,35 +383,35 @@ Partial Public Class Form1
     ''' digits overflow the ULong and throw.
     ''' </summary>
     Private Function HexToBCD(ByVal hex As String) As String
-        Dim zTemp As Short
-        Dim zHex_len As Short
-        Dim temp2 As ULong
-        Dim Hexbody() As Char
-        Dim temp1 As Short
-        temp2 = &H0S
+        Dim digit As Short
+        Dim last_index As Short
+        Dim value As ULong
+        Dim hex_chars() As Char
+        Dim ind As Short
+        value = &H0S
 
-        ReDim Hexbody(20)
+        ReDim hex_chars(20)
 
         'Bits Byte spl
-        zHex_len = hex.Length - 1
-        Hexbody = CType(hex, Char())
-        For temp1 = 0 To zHex_len
-            zTemp = 0
-            If (Char.IsDigit(Hexbody(temp1))) Then
-                zTemp = Asc(Hexbody(temp1)) - &H30S
-            ElseIf ((Asc(Hexbody(temp1)) >= &H41S) And (Asc(Hexbody(temp1)) <= &H46S)) Then
-                zTemp = Asc(Hexbody(temp1)) - &H41S + 10
-            ElseIf ((Asc(Hexbody(temp1)) >= &H61S) And (Asc(Hexbody(temp1)) <= &H66S)) Then
-                zTemp = (Asc(Hexbody(temp1)) - &H61S) + 10
+        last_index = hex.Length - 1
+        hex_chars = CType(hex, Char())
+        For ind = 0 To last_index
+            digit = 0
+            If (Char.IsDigit(hex_chars(ind))) Then
+                digit = Asc(hex_chars(ind)) - &H30S
+            ElseIf ((Asc(hex_chars(ind)) >= &H41S) And (Asc(hex_chars(ind)) <= &H46S)) Then
+                digit = Asc(hex_chars(ind)) - &H41S + 10
+            ElseIf ((Asc(hex_chars(ind)) >= &H61S) And (Asc(hex_chars(ind)) <= &H66S)) Then
+                digit = (Asc(hex_chars(ind)) - &H61S) + 10
             Else
                 'Error Situation
                 StatusCalibration.Text = "Error converting Hex to BCD!"
                 Beep()
                 Return Convert.ToString(0)
             End If
-            temp2 = temp2 * 16 + zTemp
-        Next temp1
-        Return Convert.ToString(temp2)
+            value = value * 16 + digit
+        Next ind
+        Return Convert.ToString(value)
     End Function
     Private Sub SaveAndExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAndExit.Click
         Dim Count As Byte

@@ -102,9 +102,9 @@ Partial Public Class Form1
                     ElseIf gainvalue < -90 Then
                         gainvalue = gainvalue + 180
                     End If
-                    ' The angle offset from 60 degrees is scaled by 128/smaple_angle. It is then
+                    ' The angle offset from 60 degrees is scaled by 128/sample_angle. It is then
                     ' limited to a signed 8-bit step of -128 to 127.
-                    gainvalue = (gainvalue - 60) * 128 / smaple_angle ' delta t in terms of samples
+                    gainvalue = (gainvalue - 60) * 128 / sample_angle ' delta t in terms of samples
                     If gainvalue > 127 Then
                         gainvalue = 127
                     ElseIf gainvalue < -128 Then

@@ -252,7 +252,7 @@ Partial Public Class Form1
         Cal_Phase(2).I_RMS_RAW_2 = Val(HexToBCD(GetData().Trim()))
         Cal_prog.Value = Cal_prog.Value + 5
         'Push the Sample Anlge
-        F_GAIN_temp = (-(180 * Math.Acos(Cal_Phase(2).Act_Power_raw / Cal_Phase(1).Act_Power_raw) / Math.PI) + 60) * 128 / smaple_angle
+        F_GAIN_temp = (-(180 * Math.Acos(Cal_Phase(2).Act_Power_raw / Cal_Phase(1).Act_Power_raw) / Math.PI) + 60) * 128 / sample_angle
         Cal_prog.Value = Cal_prog.Value + 5
         ' The result is held to -128..127 so that Convert.ToSByte does not overflow.
         If F_GAIN_temp > 127 Then : F_GAIN_temp = 127 : End If
@@ -528,7 +528,7 @@ Partial Public Class Form1
                 ElseIf Load_Ratio_temp < -90 Then
                     Load_Ratio_temp = Load_Ratio_temp + 180
                 End If
-                Load_Ratio_temp = (Load_Ratio_temp - 60) * 128 / smaple_angle
+                Load_Ratio_temp = (Load_Ratio_temp - 60) * 128 / sample_angle
                 If (Load_Ratio_temp > 127) Then
                     Load_Ratio_temp = 127
                 ElseIf (Load_Ratio_temp < -128) Then
