@@ -3,8 +3,6 @@ Option Explicit On
 
 Imports System.IO.Ports
 Imports System.Math
-Imports System.ComponentModel
-Imports Microsoft.Win32.SafeHandles
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -267,19 +265,19 @@ Partial Public Class Form1
         ' After writing 03, the loop polls until the low two bits read back as 01. It has no count
         ' limit, so it blocks until the meter reports that state.
         Write_cmd_Send("CAL_CONTROL", "03")
-        Cal_prog.Value = Cal_prog.Value + (5)
+        Cal_prog.Value = Cal_prog.Value + 5
         Sleep(10)
         Do
             Read_cmd_Send("CAL_CONTROL")
-        Loop Until (Val(HexToBCD(GetData().Trim)) And (3)) = 1
+        Loop Until (Val(HexToBCD(GetData().Trim)) And 3) = 1
         Cal_prog.Value = Cal_prog.Value + 10
 
         Read_cmd_Send("PHA_VAR_RAW")
-        Cal_Phase_R(1).React_Power_raw = (Val(HexToBCD(GetData().Trim)))
+        Cal_Phase_R(1).React_Power_raw = Val(HexToBCD(GetData().Trim))
         ' Readings above Long.MaxValue are taken as negative two's complement and turned into
         ' their magnitude, 2^64 - raw. For example, 2^64 - 5 becomes 5.
         If (Cal_Phase_R(1).React_Power_raw > Long.MaxValue) Then
-            Cal_Phase_R(1).React_Power_raw = CType(max_count - Cal_Phase_R(1).React_Power_raw + 1, UInt64)
+            Cal_Phase_R(1).React_Power_raw = max_count - Cal_Phase_R(1).React_Power_raw + 1
         End If
         Cal_prog.Value = Cal_prog.Value + 5
 
@@ -305,7 +303,7 @@ Partial Public Class Form1
         Cal_prog.Value = Cal_prog.Value + 5
 
 
-        VAR_GAIN = CType(temp_var, UInt16)
+        VAR_GAIN = temp_var
         VAR_GAIN = 16384
         If VAR_GAIN = 0 Then
             VAR_GAIN = 16384
@@ -325,7 +323,7 @@ Partial Public Class Form1
         If temp_var > (2 ^ 16 - 1) Then
             temp_var = (2 ^ 16) - 1
         End If
-        VAR_GLSB = CType(temp_var, UInt16)
+        VAR_GLSB = temp_var
         Cal_prog.Value = Cal_prog.Value + 5
 
         temp_cfn = 2 ^ 32 * Val(Meter_Const_Enter.Value) * 0.8660254037 * Val(C2_Voltage.Text) * Val(C2_Current.Text) / 3600000 / 7680
@@ -358,9 +356,9 @@ Partial Public Class Form1
         End If
         Cal_prog.Value = Cal_prog.Value + 5
 
-        CF_NUM_R = CType(temp_num, UInt16)
-        ' CType rounds to the nearest whole number, so 3.6 becomes 4.
-        CF_DEN_R = CType(temp_den, Byte)
+        CF_NUM_R = temp_num
+        ' The conversion rounds to the nearest whole number, so 3.6 becomes 4.
+        CF_DEN_R = temp_den
 
         Cal_prog.Value = Cal_prog.Value + 5
 
@@ -404,10 +402,10 @@ Partial Public Class Form1
         Cal_prog.Value = Cal_prog.Value + 10
         Do
             Read_cmd_Send("CAL_CONTROL")
-        Loop Until (Val(HexToBCD(GetData().Trim)) And (3)) = 1
+        Loop Until (Val(HexToBCD(GetData().Trim)) And 3) = 1
         Cal_prog.Value = Cal_prog.Value + 20
         Read_cmd_Send("PHA_VAR_RAW")
-        Cal_Phase_R(2).React_Power_raw = (Val(HexToBCD(GetData().Trim)))
+        Cal_Phase_R(2).React_Power_raw = Val(HexToBCD(GetData().Trim))
 
         Cal_prog.Value = Cal_prog.Value + 5
 

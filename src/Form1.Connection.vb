@@ -257,7 +257,7 @@ Partial Public Class Form1
         SerialPort1.DiscardInBuffer()
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("PHA_V_RMS")
-            Vr.Text = (Ins_dot(HexToBCD(GetData().Trim), 1))
+            Vr.Text = Ins_dot(HexToBCD(GetData().Trim), 1)
             ' Negative readings are shown as 0. Frequency is not clamped.
             If Val(Vr.Text) < 0 Then Vr.Text = 0
             V.Text = Vr.Text
@@ -265,18 +265,18 @@ Partial Public Class Form1
         End If
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("PHA_I_RMS")
-            Ir.Text = (Ins_dot(HexToBCD(GetData().Trim), 2))
+            Ir.Text = Ins_dot(HexToBCD(GetData().Trim), 2)
             If Val(Ir.Text) < 0 Then Ir.Text = 0
             I.Text = Ir.Text
         End If
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("FREQUENCY")
-            freq_ins.Text = (Ins_dot(HexToBCD(GetData().Trim), 2))
+            freq_ins.Text = Ins_dot(HexToBCD(GetData().Trim), 2)
             Frequency_Display.Text = freq_ins.Text
         End If
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("PHA_W")
-            Pact.Text = (Ins_dot(HexToBCD(GetData().Trim), 7))
+            Pact.Text = Ins_dot(HexToBCD(GetData().Trim), 7)
             ' Ins_dot must return at least 6 characters here, or Substring throws.
             Pact.Text = Pact.Text.Substring(0, 6)
             If Val(Pact.Text) < 0 Then Pact.Text = 0
@@ -284,7 +284,7 @@ Partial Public Class Form1
         End If
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("PHA_VAR")
-            Prea.Text = (Ins_dot(HexToBCD(GetData().Trim), 7))
+            Prea.Text = Ins_dot(HexToBCD(GetData().Trim), 7)
             Prea.Text = Prea.Text.Substring(0, 6)
             If Val(Prea.Text) < 0 Then Prea.Text = 0
             VAR.Text = Prea.Text
@@ -293,7 +293,7 @@ Partial Public Class Form1
 
         If UpdateTimer.Enabled = False Then
             Read_cmd_Send("PHA_VA")
-            Papp.Text = (Ins_dot(HexToBCD(GetData().Trim), 7))
+            Papp.Text = Ins_dot(HexToBCD(GetData().Trim), 7)
             Papp.Text = Papp.Text.Substring(0, 6)
             If Val(Papp.Text) < 0 Then Papp.Text = 0
             VA.Text = Papp.Text
@@ -307,7 +307,7 @@ Partial Public Class Form1
             For COUNT_IT = 1 To num_regs
                 If (MeterRegs(COUNT_IT).RegMon = True And (UpdateTimer.Enabled = False)) Then
                     Read_cmd_Send(MeterRegs(COUNT_IT).RegName)
-                    RegView.Item("value", COUNT_IT - 1).Value = "0x" + ((GetData().Trim))
+                    RegView.Item("value", COUNT_IT - 1).Value = "0x" + GetData().Trim
                     RegView.Rows(COUNT_IT - 1).Selected = True
 
                 End If

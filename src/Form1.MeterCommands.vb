@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -102,7 +101,7 @@ Partial Public Class Form1
             If UpdateTimer.Enabled = False Then
                 Read_cmd_Send(MeterRegs(ind).RegName)
                 ' The register table starts at 1, while grid rows start at 0.
-                RegView.Item("value", ind - 1).Value = "0x" + (GetData()).Trim
+                RegView.Item("value", ind - 1).Value = "0x" + GetData().Trim
                 Reg_update.Value = Reg_update.Value + 3
 
                 ' A step of 3 wraps to 5 once it reaches 100. The highest value is then 99 + 3 =
@@ -168,7 +167,7 @@ Partial Public Class Form1
         SerialPort1.DiscardInBuffer()
         SendToEnergyMeter(ind + 5)
         ' The reply is read so it does not sit in the input buffer, then it is discarded.
-        reg_temp = (GetData()).Trim
+        reg_temp = GetData().Trim
 
 
     End Sub
@@ -206,16 +205,10 @@ Partial Public Class Form1
 
     Private Function read_port() As Integer
 
-        Dim received As Integer
-        Dim temp As Integer
-
         ' Once serial_err is set, every call returns 0 without touching the port.
         If serial_err = False Then
             Try
-                received = SerialPort1.ReadByte()
-                temp = received
-
-                Return temp
+                Return SerialPort1.ReadByte()
             Catch ex As TimeoutException
 
                 ' On a timeout, live refresh stops, meter detection resumes and calibration is
@@ -248,7 +241,7 @@ Partial Public Class Form1
         Dim count As Short
         Dim data As String
         Dim header As String
-        Dim DATA_ARRAY(20) As Char
+        Dim DATA_ARRAY() As Char
         Dim ind As Integer
 
         data = ""
@@ -374,60 +367,60 @@ Partial Public Class Form1
                 If (LINE_CYCLE <> 8) And (LINE_CYCLE <> 7) And (LINE_CYCLE <> 6) And (LINE_CYCLE <> 5) And (LINE_CYCLE <> 4) Then LINE_CYCLE = 7
 
                 Read_cmd_Send("PHA_W_GAIN")
-                W_GAIN = Val(HexToBCD((GetData).Trim))
+                W_GAIN = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
 
                 Read_cmd_Send("PHA_VA_GAIN")
-                VA_GAIN = Val(HexToBCD((GetData).Trim))
+                VA_GAIN = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
 
                 Read_cmd_Send("PHA_V_RMS_OFF")
-                V_RMS_OFF = Val(HexToBCD((GetData).Trim))
+                V_RMS_OFF = Val(HexToBCD(GetData.Trim))
                 Sleep(100)
 
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_V_RMS_GLSB")
-                V_RMS_GLSB = Val(HexToBCD((GetData).Trim))
+                V_RMS_GLSB = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_W_GLSB")
-                W_GLSB = Val(HexToBCD((GetData).Trim))
+                W_GLSB = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_VA_GLSB")
-                VA_GLSB = Val(HexToBCD((GetData).Trim))
+                VA_GLSB = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("CFNUM")
-                CF_NUM = Val(HexToBCD((GetData).Trim))
+                CF_NUM = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("CFDEN")
-                CF_DEN = Val(HexToBCD((GetData).Trim))
+                CF_DEN = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("CFNUM_REACTIVE")
-                CF_NUM_R = Val(HexToBCD((GetData).Trim))
+                CF_NUM_R = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("CFDEN_REACTIVE")
-                CF_DEN_R = Val(HexToBCD((GetData).Trim))
+                CF_DEN_R = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_DELAY")
                 Dim raw_value As Double
-                raw_value = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD(GetData.Trim))
                 ' Folds the unsigned byte into a signed 8-bit value, for example 200 becomes -56.
                 If raw_value > 127 Then
                     PH_DELAY = raw_value - 256
@@ -438,7 +431,7 @@ Partial Public Class Form1
 
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_W_OFF")
-                raw_value = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 ' The value is held in a Double so readings above Int32 range survive until
@@ -452,17 +445,17 @@ Partial Public Class Form1
                 Cal_prog.Value = Cal_prog.Value + 5
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_VAR_GAIN")
-                VAR_GAIN = Val(HexToBCD((GetData).Trim))
+                VAR_GAIN = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_VAR_GLSB")
-                VAR_GLSB = Val(HexToBCD((GetData).Trim))
+                VAR_GLSB = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_VAR_OFF")
-                raw_value = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
@@ -473,12 +466,12 @@ Partial Public Class Form1
                 End If
 
                 Read_cmd_Send("PHA_I_RMS_GLSB")
-                I_RMS_GLSB = Val(HexToBCD((GetData).Trim))
+                I_RMS_GLSB = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
                 Read_cmd_Send("PHA_I_RMS_OFF")
-                raw_value = Val(HexToBCD((GetData).Trim))
+                raw_value = Val(HexToBCD(GetData.Trim))
 
                 Sleep(100)
                 ' Folds the unsigned 16-bit value, for example 65535 becomes -1.

@@ -1,7 +1,4 @@
 Imports System.IO.Ports
-Imports System.IO.Stream
-Imports System.Convert
-Imports System.Byte
 
 
 Partial Public Class Form1
@@ -212,7 +209,7 @@ Partial Public Class Form1
         Act_Power_Off_RAW /= Cal_Phase(3).LINE_CYC_NUM
         ' Hex of a negative Int32 gives its eight-digit two's complement, so -1 is sent as
         ' "FFFFFFFF".
-        W_OFF = CType(Int(Act_Power_Off_RAW), Int32)
+        W_OFF = Int(Act_Power_Off_RAW)
         Write_cmd_Send("PHA_W_OFF", Hex(W_OFF))
 
         Cal_prog.Value = 100
@@ -261,7 +258,7 @@ Partial Public Class Form1
             Loop
         End If
         ' Int rounds toward negative infinity, so -0.4 gives -1 and 0.9 gives 0.
-        I_RMS_OFF = CType(Int(V_2), Int16) : Cal_prog.Value += 5
+        I_RMS_OFF = Int(V_2) : Cal_prog.Value += 5
 
         'Calibration of Register CTRL2.I_RMS_GLSB
         V_2 = ((Val(C1_Current.Text) * 32768.0F / ILSB) / Math.Sqrt((Cal_Phase(1).I_RMS_RAW_2 / 65536) + (I_RMS_OFF)))
@@ -313,7 +310,7 @@ Partial Public Class Form1
             CF_DEN_temp = 1
         End If
 
-        CF_DEN_temp = Convert.ToByte(CF_DEN_temp) : Cal_prog.Value += 10
+        Cal_prog.Value += 10
 
         'Calibration of Register CTRL1.CF_DEN and CF_NUM
         CF_NUM = Convert.ToUInt16(CF_NUM_temp)
@@ -354,11 +351,9 @@ Partial Public Class Form1
         Dim ind As Short
         value = &H0S
 
-        ReDim hex_chars(20)
-
         'Bits Byte spl
         last_index = hex.Length - 1
-        hex_chars = CType(hex, Char())
+        hex_chars = hex.ToCharArray()
         For ind = 0 To last_index
             digit = 0
             If (Char.IsDigit(hex_chars(ind))) Then
@@ -390,11 +385,9 @@ Partial Public Class Form1
         Dim ind As Short
         value = &H0S
 
-        ReDim hex_chars(20)
-
         'Bits Byte spl
         last_index = hex.Length - 1
-        hex_chars = CType(hex, Char())
+        hex_chars = hex.ToCharArray()
         For ind = 0 To last_index
             digit = 0
             If (Char.IsDigit(hex_chars(ind))) Then
@@ -407,7 +400,7 @@ Partial Public Class Form1
                 'Error Situation
                 StatusCalibration.Text = "Error converting Hex to BCD!"
                 Beep()
-                Return Convert.ToString(0)
+                Return "0"
             End If
             value = value * 16 + digit
         Next ind

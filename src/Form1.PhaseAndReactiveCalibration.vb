@@ -155,7 +155,7 @@ Partial Public Class Form1
                 MsgBox("Unable to establish connection with Meter. Please check connections")
             End If
         Else
-            MsgBox(("COM Port is not selected"))
+            MsgBox("COM Port is not selected")
         End If
     End Sub
 
@@ -250,7 +250,7 @@ Partial Public Class Form1
                 MsgBox("Unable to establish connection with Meter. Please check connections")
             End If
         Else
-            MsgBox(("COM Port is not selected"))
+            MsgBox("COM Port is not selected")
         End If
     End Sub
 

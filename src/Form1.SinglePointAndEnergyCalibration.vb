@@ -184,11 +184,10 @@ Partial Public Class Form1
             CF_DEN_TEMP = 1
         End If
 
-        ' Convert.ToByte rounds the fractional logarithm to the nearest integer, with halves going
-        ' to even.
-        CF_DEN_TEMP = Convert.ToByte(CF_DEN_TEMP)
         Cal_prog.Value = Cal_prog.Value + 10
         CF_NUM = Convert.ToUInt16(CF_NUM_TEMP)
+        ' Convert.ToByte rounds the fractional logarithm to the nearest integer, with halves going
+        ' to even.
         CF_DEN = Convert.ToByte(CF_DEN_TEMP)
         '************************************************************************************
 
@@ -377,7 +376,7 @@ Partial Public Class Form1
                 Save.Text = "Saving the Data to EEPROM"
                 Cal_status.Value = Cal_status.Value + 5
                 'Active
-                Load_Start = Load_Start / (Convert.ToDouble(Meter_const_num.Value) * Val(Max_Volt_NL.Text) * Val(Start_Curr_NL.Text))
+                Load_Start = Load_Start / (Meter_const_num.Value * Val(Max_Volt_NL.Text) * Val(Start_Curr_NL.Text))
                 ' Math.Round rounds the seconds to a whole number (halves to even) before they are
                 ' capped and split into minutes and seconds.
                 Load_Start = Math.Round(Load_Start)

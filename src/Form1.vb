@@ -107,8 +107,8 @@ Partial Public Class Form1
     ''' calling thread for the whole interval. On the UI thread, the form stops repainting and its
     ''' Windows Forms timers cannot tick until it returns.
     ''' </summary>
-    Public Shared Sub Sleep(ByVal dwMilliseconds As Long)
-        System.Threading.Thread.Sleep(CInt(dwMilliseconds))
+    Public Shared Sub Sleep(ByVal milliseconds As Integer)
+        System.Threading.Thread.Sleep(milliseconds)
     End Sub
 
 End Class
