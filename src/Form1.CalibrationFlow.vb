@@ -236,9 +236,7 @@ Partial Public Class Form1
         Dim temp_cfd As Double = 0
         temp_num = 0
         temp_den = 0
-        ' Long.MaxValue * 2 + 1 is 2^64 - 1, the largest UInt64.
-        max_count = Long.MaxValue
-        max_count = max_count * 2 + 1
+        max_count = UInt64.MaxValue
         Cal_prog.Visible = True
         Cal_prog.Enabled = True
         ' The progress steps below add up to exactly 100. A ProgressBar throws if Value goes past
@@ -376,8 +374,6 @@ Partial Public Class Form1
     ''' stage 1 reading scaled down by current.
     ''' </summary>
     Private Sub Calibration_Stage_2_R()
-        Dim max_count As UInt64 = Long.MaxValue
-        max_count = max_count * 2 + 1
         Cal_prog.Visible = True
         Cal_prog.Enabled = True
         Cal_prog.Value = 0

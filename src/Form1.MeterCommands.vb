@@ -436,7 +436,7 @@ Partial Public Class Form1
                 Sleep(100)
                 ' The value is held in a Double so readings above Int32 range survive until
                 ' folded, for example 4294967295 becomes -1.
-                If (raw_value > 2147483647) Then
+                If (raw_value > Integer.MaxValue) Then
                     W_OFF = raw_value - 4294967296.0
                 Else
                     W_OFF = raw_value
@@ -459,7 +459,7 @@ Partial Public Class Form1
 
                 Sleep(100)
                 Cal_prog.Value = Cal_prog.Value + 5
-                If (raw_value > 2147483647) Then
+                If (raw_value > Integer.MaxValue) Then
                     VAR_OFF = raw_value - 4294967296.0
                 Else
                     VAR_OFF = raw_value

@@ -37,7 +37,7 @@ Partial Public Class Form1
         Read_cmd_Send("PHA_VA_RAW") : Cal_Phase(1).App_Power_raw = Val(HexToBCD(GetData.Trim))
         ' A reading above the signed 64-bit maximum has its top bit set and is taken as a negative
         ' two's-complement value.
-        If Cal_Phase(1).App_Power_raw > &H7FFFFFFFFFFFFFFFL Then
+        If Cal_Phase(1).App_Power_raw > Long.MaxValue Then
             MsgBox("Negetive Apparent Power Registered. Aborting Calibration")
             Abort_Cal()
             Exit Sub
@@ -45,7 +45,7 @@ Partial Public Class Form1
 
         Cal_prog.Value += 5
         Read_cmd_Send("PHA_W_RAW") : Cal_Phase(1).Act_Power_raw = Val(HexToBCD(GetData.Trim))
-        If Cal_Phase(1).Act_Power_raw > &H7FFFFFFFFFFFFFFFL Then
+        If Cal_Phase(1).Act_Power_raw > Long.MaxValue Then
             MsgBox("Negetive Active Power Registered. Aborting Calibration")
             Abort_Cal()
             Exit Sub

@@ -50,7 +50,7 @@ Partial Public Class Form1
         Read_cmd_Send("PHA_VA_RAW")
         Cal_Phase(1).App_Power_raw = Val(HexToBCD(GetData().Trim()))
         ' A raw reading above Int64.MaxValue has its top bit set and is taken as a negative power.
-        If Cal_Phase(1).App_Power_raw > 9223372036854775807 Then
+        If Cal_Phase(1).App_Power_raw > Long.MaxValue Then
             MsgBox("Negetive Apparent Power Registered. Aborting Calibration")
             Abort_Cal()
             Exit Sub
@@ -58,7 +58,7 @@ Partial Public Class Form1
         Cal_prog.Value = Cal_prog.Value + 5
         Read_cmd_Send("PHA_W_RAW")
         Cal_Phase(1).Act_Power_raw = Val(HexToBCD(GetData().Trim()))
-        If Cal_Phase(1).Act_Power_raw > 9223372036854775807 Then
+        If Cal_Phase(1).Act_Power_raw > Long.MaxValue Then
             MsgBox("Negetive Active Power Registered. Aborting Calibration")
             Abort_Cal()
             Exit Sub
@@ -217,7 +217,7 @@ Partial Public Class Form1
         Dim Energy_2 As Double = 0
         Dim CF_NUM_R_temp As Double = 0
         Dim CF_DEN_R_temp As Double = 0
-        Dim React_Offset As Double = 2 ^ 64 - 1
+        Dim React_Offset As Double = UInt64.MaxValue
         Dim W_OFF_temp As Double = 0
 
         'Calibration for Phase 2 (Single Phase)
@@ -300,7 +300,7 @@ Partial Public Class Form1
         Write_cmd_Send("PHA_DELAY", Hex(PH_DELAY))
         Read_cmd_Send("PHA_VAR_RAW")
         Cal_Phase_R(1).React_Power_raw = Val(HexToBCD(GetData().Trim()))
-        If Cal_Phase_R(1).React_Power_raw > 9223372036854775807 Then : Cal_Phase_R(1).React_Power_raw = React_Offset - Cal_Phase_R(1).React_Power_raw + 1 : End If
+        If Cal_Phase_R(1).React_Power_raw > Long.MaxValue Then : Cal_Phase_R(1).React_Power_raw = React_Offset - Cal_Phase_R(1).React_Power_raw + 1 : End If
         Cal_prog.Value = Cal_prog.Value + 5
 
         'Read the full Energy
