@@ -227,11 +227,11 @@ Partial Public Class Form1
     ''' PHA_VAR_GLSB and the reactive CF numerator and denominator.
     ''' </summary>
     Private Sub Calibration_Stage_1_R()
-        Dim Act_Energy_raw As Double
+        Dim React_Energy_raw As Double
         Dim max_count As UInt64
         Dim temp_den, temp_num As Double
         Dim temp_var As Double = 0
-        Act_Energy_raw = 0
+        React_Energy_raw = 0
         Dim temp_cfn As Double = 0
         Dim temp_cfd As Double = 0
         temp_num = 0
@@ -281,7 +281,7 @@ Partial Public Class Form1
 
         Read_cmd_Send("ENERGY_REACTIVE_RAW")
 
-        Act_Energy_raw = Val(HexToBCD(GetData().Trim))
+        React_Energy_raw = Val(HexToBCD(GetData().Trim))
         Cal_prog.Value = Cal_prog.Value + 5
 
 
@@ -327,7 +327,7 @@ Partial Public Class Form1
         temp_cfn = 2 ^ 32 * Val(Meter_Const_Enter.Value) * 0.8660254037 * Val(C2_Voltage.Text) * Val(C2_Current.Text) / 3600000 / 7680
 
         ' Raw reactive energy per (line cycles * 256). With 256 cycles the divisor is 65536.
-        temp_cfd = Act_Energy_raw / (Val(LINE_CYC_NUM.Text) * 256)
+        temp_cfd = React_Energy_raw / (Val(LINE_CYC_NUM.Text) * 256)
 
         temp_num = temp_cfn * 32768 / temp_cfd
 

@@ -8,7 +8,7 @@ Partial Class Form1
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
-        Me.Power_cal = New System.Windows.Forms.TabControl()
+        Me.Main_Tabs = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Meter_Present = New System.Windows.Forms.Label()
@@ -236,7 +236,7 @@ Partial Class Form1
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown()
         Me.Label43 = New System.Windows.Forms.Label()
-        Me.Power_cal.SuspendLayout()
+        Me.Main_Tabs.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox9.SuspendLayout()
@@ -281,17 +281,17 @@ Partial Class Form1
         CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'Power_cal
+        'Main_Tabs
         '
-        Me.Power_cal.Controls.Add(Me.TabPage1)
-        Me.Power_cal.Controls.Add(Me.TabPage2)
-        Me.Power_cal.Controls.Add(Me.TabPage3)
-        Me.Power_cal.Controls.Add(Me.TabPage4)
-        Me.Power_cal.Location = New System.Drawing.Point(4, 6)
-        Me.Power_cal.Name = "Power_cal"
-        Me.Power_cal.SelectedIndex = 0
-        Me.Power_cal.Size = New System.Drawing.Size(863, 690)
-        Me.Power_cal.TabIndex = 0
+        Me.Main_Tabs.Controls.Add(Me.TabPage1)
+        Me.Main_Tabs.Controls.Add(Me.TabPage2)
+        Me.Main_Tabs.Controls.Add(Me.TabPage3)
+        Me.Main_Tabs.Controls.Add(Me.TabPage4)
+        Me.Main_Tabs.Location = New System.Drawing.Point(4, 6)
+        Me.Main_Tabs.Name = "Main_Tabs"
+        Me.Main_Tabs.SelectedIndex = 0
+        Me.Main_Tabs.Size = New System.Drawing.Size(863, 690)
+        Me.Main_Tabs.TabIndex = 0
         '
         'TabPage1
         '
@@ -2659,14 +2659,14 @@ Partial Class Form1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(867, 694)
-        Me.Controls.Add(Me.Power_cal)
+        Me.Controls.Add(Me.Main_Tabs)
         Me.DoubleBuffered = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
         Me.Name = "Form1"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Norvador Energy Meter - 1 Phase"
-        Me.Power_cal.ResumeLayout(False)
+        Me.Main_Tabs.ResumeLayout(False)
         Me.TabPage1.ResumeLayout(False)
         Me.TabPage1.PerformLayout()
         Me.GroupBox1.ResumeLayout(False)

@@ -54,7 +54,7 @@ Public Class FormDriver
         Do Until TypeOf parent Is TabPage
             parent = parent.Parent
         Loop
-        Form.Power_cal.SelectedTab = DirectCast(parent, TabPage)
+        Form.Main_Tabs.SelectedTab = DirectCast(parent, TabPage)
         button.PerformClick()
     End Sub
 

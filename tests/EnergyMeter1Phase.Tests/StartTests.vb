@@ -7,7 +7,7 @@ Public Class StartTests
         Dim lines = File.ReadAllLines("Registers.txt").Where(Function(l) l.Trim() <> "").ToArray()
         Using driver As New FormDriver()
             Dim grid = driver.Form.RegView
-            Assert.Equal("Energy Meter", driver.Form.Power_cal.SelectedTab.Text)
+            Assert.Equal("Energy Meter", driver.Form.Main_Tabs.SelectedTab.Text)
             For row = 0 To lines.Length - 1
                 Dim fields = lines(row).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
                 Assert.Equal(row + 1, CInt(grid.Item("Slno", row).Value))
