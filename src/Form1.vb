@@ -40,9 +40,6 @@ Partial Public Class Form1
     Friend WithEvents Max_Volt_NL As System.Windows.Forms.TextBox
     Friend WithEvents Label58 As System.Windows.Forms.Label
     Friend WithEvents Label41 As System.Windows.Forms.Label
-    ''' <summary>
-    ''' Meter_const_num is a third NumericUpDown under the same Decimal and range rule.
-    ''' </summary>
     Friend WithEvents Meter_const_num As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label60 As System.Windows.Forms.Label
 
